@@ -12,9 +12,7 @@ Public Class SOPTransactionType
 End Class
 
 Public Class taSopHdrIvcInsert
-    Public Property SOPTYPE As Short
     Public Property SOPNUMBE As String
-    Public Property CUSTNMBR As String
 End Class
 
 Public Class taSopLineIvcInsert_ItemsTaSopLineIvcInsert
@@ -23,7 +21,6 @@ Public Class taSopLineIvcInsert_ItemsTaSopLineIvcInsert
 End Class
 
 Public Class taSopSerial_ItemsTaSopSerial
-    Public Property ITEMNMBR As String
     Public Property SERLNMBR As String
 End Class
 
@@ -36,7 +33,6 @@ End Class
 
 Public Class taIVTransactionHeaderInsert
     Public Property IVDOCNBR As String
-    Public Property IVDOCTYP As Short
 End Class
 
 Public Class taIVTransactionLineInsert_ItemsTaIVTransactionLineInsert
@@ -50,6 +46,5 @@ Public Class taIVTransactionLotInsert_ItemsTaIVTransactionLotInsert
 End Class
 
 Public Class taIVTransactionSerialInsert_ItemsTaIVTransactionSerialInsert
-    Public Property ITEMNMBR As String
     Public Property SERLTNUM As String
 End Class
